@@ -870,7 +870,7 @@ ByVal sender As Object, ByVal e As System.EventArgs _
 
             Cursor.Current = Cursors.WaitCursor
             ' Create a stream of the Binary Reader.
-            stream = New FileStream(filename, IO.FileMode.Open, IO.FileAccess.Read)
+            stream = New FileStream(filename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
             reader = New BinaryReader(stream)
             ' Setup memory.
             ReDim binView(0 To CInt(stream.Length) - 1)
@@ -915,7 +915,7 @@ ByVal sender As Object, ByVal e As System.EventArgs _
 
             Cursor.Current = Cursors.WaitCursor
             ' Create a stream of the Binary Reader.
-            stream = New FileStream(filename, IO.FileMode.Open, IO.FileAccess.Read)
+            stream = New FileStream(filename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
             reader = New BinaryReader(stream)
             ' Setup memory.
             ReDim binView(0 To CInt(stream.Length) - 1)
@@ -968,17 +968,17 @@ ByVal sender As Object, ByVal e As System.EventArgs _
             Cursor.Current = Cursors.WaitCursor
             ' If the existing file cannot be opened for writing, a message is shown and nothing is
             ' written.
-            If IO.File.Exists(filename) Then
+            If System.IO.File.Exists(filename) Then
                 Dim message As String
                 Try
-                    stream = New FileStream(filename, IO.FileMode.Create, IO.FileAccess.Write)
+                    stream = New FileStream(filename, System.IO.FileMode.Create, System.IO.FileAccess.Write)
                 Catch
                     message = "Cannot save as this filename.    "
                     MessageBox.Show(message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End Try
             Else
-                stream = New FileStream(filename, IO.FileMode.CreateNew, IO.FileAccess.Write)
+                stream = New FileStream(filename, System.IO.FileMode.CreateNew, System.IO.FileAccess.Write)
             End If
             writer = New BinaryWriter(stream)
             If (_bytesMain_W IsNot Nothing) Then
@@ -1018,17 +1018,17 @@ ByVal sender As Object, ByVal e As System.EventArgs _
         If (filename <> "") Then
             ' Write data.
             Cursor.Current = Cursors.WaitCursor
-            If IO.File.Exists(filename) Then
+            If System.IO.File.Exists(filename) Then
                 Dim message As String
                 Try
-                    stream = New FileStream(filename, IO.FileMode.Create, IO.FileAccess.Write)
+                    stream = New FileStream(filename, System.IO.FileMode.Create, System.IO.FileAccess.Write)
                 Catch
                     message = "Cannot save as this filename.    "
                     MessageBox.Show(message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End Try
             Else
-                stream = New FileStream(filename, IO.FileMode.CreateNew, IO.FileAccess.Write)
+                stream = New FileStream(filename, System.IO.FileMode.CreateNew, System.IO.FileAccess.Write)
             End If
             writer = New BinaryWriter(stream)
 
@@ -1098,17 +1098,17 @@ ByVal sender As System.Object, ByVal e As System.EventArgs _
         Cursor.Current = Cursors.WaitCursor
         ' File.Delete does not throw when the file is absent, so a stale copy is removed without a
         ' check.
-        IO.File.Delete(updateFilepath)
+        System.IO.File.Delete(updateFilepath)
         Try
             Dim request As HttpWebRequest
             Dim response As HttpWebResponse
-            Dim input As IO.Stream
+            Dim input As System.IO.Stream
             Dim output As FileStream
             Dim buff As Integer
             request = CType(WebRequest.Create(updateURLPath), HttpWebRequest)
             response = CType(request.GetResponse(), HttpWebResponse)
             input = response.GetResponseStream()
-            output = New FileStream(updateFilepath, IO.FileMode.Create, IO.FileAccess.Write)
+            output = New FileStream(updateFilepath, System.IO.FileMode.Create, System.IO.FileAccess.Write)
             Do
                 buff = input.ReadByte()
                 If buff = -1 Then
@@ -1173,7 +1173,7 @@ ByVal sender As System.Object, ByVal e As System.EventArgs _
             MessageBox.Show(message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
         ' Delete a file.
-        IO.File.Delete(updateFilepath)
+        System.IO.File.Delete(updateFilepath)
         Cursor.Current = Cursors.Default
     End Sub
 

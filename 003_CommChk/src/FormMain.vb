@@ -111,6 +111,10 @@ End Structure
 	''' </summary>
 	<STAThread()> _
 	Public Shared Sub Main()
+		AppValue.EditionName = AppEdition.StandardEdition
+		' No licence key exists in this source; a fresh value each run keeps the licence dialog at
+		' every start and refuses any key typed into it.
+		AppValue.LicenseKey = Guid.NewGuid().ToString()
 		Application.Run(New FormMain())
 	End Sub
 

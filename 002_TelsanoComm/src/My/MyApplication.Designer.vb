@@ -13,7 +13,7 @@ Namespace My
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>  _
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.FormMain
+            Me.MainForm = Global.Telsano.Comm.FormMain
         End Sub
     End Class
 End Namespace
