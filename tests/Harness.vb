@@ -41,12 +41,39 @@ Friend Class Script
                            Dim target As Button = FindDialogButton(button, dialog)
                            If target Is Nothing Then Return False
                            Dim text As Object = Ui.Member(dialog, "msgbox_text")
-                           Messages.Add(If(text, dialog.Text).ToString())
-                           target.PerformClick()
+                           Messages.Add(If(text, String.Join(" ", {dialog.Text}.Concat(Ui.AllControls(dialog).OfType(Of Label)().Select(Function(l) l.Text)))).ToString())
+                           press(target)
                            Return True
                        End Function)
         Return Me
     End Function
+
+    ''' <summary>Waits for a file dialog, types the path into it and presses Open or Save.</summary>
+    Public Function ChooseFile(ByVal path As String) As Script
+        _steps.Enqueue(Function()
+                           Dim dialog As Form = Nothing
+                           Dim target As Button = If(FindDialogButton("Open", dialog), FindDialogButton("Save", dialog))
+                           If target Is Nothing Then Return False
+                           Ui.AllControls(dialog).OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                           press(target)
+                           Return True
+                       End Function)
+        Return Me
+    End Function
+
+    ''' <summary>Types into the text box of the modal dialog that is open.</summary>
+    Public Function TypeInDialog(ByVal text As String) As Script
+        Return [Do](Sub()
+                        Dim dialog As Form = Nothing
+                        FindDialogButton("", dialog)
+                        Ui.AllControls(dialog).OfType(Of TextBox)().First(Function(t) Not t.ReadOnly).Text = text
+                    End Sub)
+    End Function
+
+    ''' <summary>Posted, since a click can open the next dialog.</summary>
+    Private Sub press(ByVal button As Button)
+        _context.Post(Sub(state) button.PerformClick(), Nothing)
+    End Sub
 
     Public Sub Run(Optional ByVal seconds As Integer = 30)
         _deadline = Date.Now.AddSeconds(seconds)
@@ -77,7 +104,7 @@ Friend Class Script
 
     Private Sub checkDeadline()
         If _failure Is Nothing AndAlso _deadline < Date.Now Then
-            fail(New TimeoutException("step " & (Messages.Count + 1) & " timed out; dialogs: " & String.Join(" | ", Messages)))
+            fail(New TimeoutException("timed out; dialogs: " & String.Join(" | ", Messages) & "; forms: " & String.Join(", ", Application.OpenForms.Cast(Of Form)().Select(Function(f) f.Name & If(f.Modal, " modal", "") & If(f.Visible, " visible", "")))))
         End If
     End Sub
 
@@ -95,7 +122,7 @@ Friend Class Script
         For Each form As Form In Application.OpenForms.Cast(Of Form)().Reverse()
             If form.Modal AndAlso form.Visible Then
                 dialog = form
-                Return Ui.AllControls(form).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = text)
+                Return Ui.AllControls(form).OfType(Of Button)().FirstOrDefault(Function(b) b.Visible AndAlso b.Text.Replace("&", "") = text)
             End If
         Next
         Return Nothing
@@ -155,17 +182,18 @@ Friend Class App
     ''' </summary>
     Public Shared Sub Prepare(ByVal program As String, Optional ByVal register As Boolean = True)
         File.Delete(IniPath)
-        Ports.Ready()
+        StandIns.Ready()
         AppValue.EditionName = If(program = TelsanoComm, Global.CommChk.AppEdition.ProfessionalEdition, Global.CommChk.AppEdition.StandardEdition)
         AppValue.UpdateCheckId = New Guid("5c0f7d2e-8a41-4b6e-9d3f-27e1a4c6b809")
         AppValue.LicenseKey = TestKey
         If register Then Call New Telsano.Setting.AwIni().WriteValue("User", "LicenseKey", TestKey)
     End Sub
 
-    Public Sub New(ByVal program As String, Optional ByVal prepared As Boolean = False)
+    ''' <summary>Opens the program's main form; prepared: AppValue and the settings are set already.</summary>
+    Public Sub New(ByVal program As String, Optional ByVal prepared As Boolean = False, Optional ByVal show As Boolean = True)
         If Not prepared Then Prepare(program)
         Form = If(program = TelsanoComm, CType(New Telsano.Comm.FormMain(), Form), New Global.CommChk.FormMain())
-        Form.Show()
+        If show Then Form.Show()
     End Sub
 
     Public Function Ctl(Of T)(ByVal name As String) As T
@@ -219,25 +247,27 @@ Friend Class App
 End Class
 
 ''' <summary>
-''' COM1 and COM2 as a null-modem pair (socat), in the folder COMM_PORT_DIR names for the serial
-''' port stand-in; and an opener on PATH that records what it is given.
+''' The stand-ins the programs use, started once: COM1 and COM2 as a null-modem pair (socat) in the
+''' folder COMM_PORT_DIR names, and the update server (stubs/update-server.conf) as the HTTP proxy.
 ''' </summary>
-Friend Module Ports
-    Private _socat As Process
+Friend Module StandIns
+    Private _started As List(Of Process)
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "commchk-tests-" & Process.GetCurrentProcess().Id)
-    Public ReadOnly OpenedLog As String = Path.Combine(Folder, "opened.log")
+    ''' <summary>Where the update server finds http://www.serialtools.example/en/update/ files.</summary>
+    Public ReadOnly UpdateFolder As String = Path.Combine(Folder, "updates/en/update")
 
     Public Sub Ready()
-        If _socat IsNot Nothing Then Return
-        Directory.CreateDirectory(Folder)
+        If _started IsNot Nothing Then Return
+        Directory.CreateDirectory(UpdateFolder)
         Environment.SetEnvironmentVariable("COMM_PORT_DIR", Folder)
-        Dim opener As String = Path.Combine(Folder, "xdg-open")
-        File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & OpenedLog & "'" & vbLf)
-        Process.Start("chmod", "+x " & opener).WaitForExit()
-        Environment.SetEnvironmentVariable("PATH", Folder & ":" & Environment.GetEnvironmentVariable("PATH"))
-        _socat = Process.Start("socat", String.Format("pty,raw,echo=0,link={0}/COM1 pty,raw,echo=0,link={0}/COM2", Folder))
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub(s, e) _socat.Kill()
-        While Not (File.Exists(Path.Combine(Folder, "COM1")) AndAlso File.Exists(Path.Combine(Folder, "COM2")))
+        Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:8631")
+        Dim conf As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs/update-server.conf"))
+        _started = New List(Of Process) From {
+            Process.Start("socat", String.Format("pty,raw,echo=0,link={0}/COM1 pty,raw,echo=0,link={0}/COM2", Folder)),
+            Process.Start("nginx", String.Format("-p {0}/updates -c {1}", Folder, conf))}
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub(s, e) _started.ForEach(Sub(p) p.Kill())
+        While Not (File.Exists(Path.Combine(Folder, "COM1")) AndAlso File.Exists(Path.Combine(Folder, "COM2")) AndAlso File.Exists(Path.Combine(Folder, "updates/update-server.pid")))
+            If _started.Any(Function(p) p.HasExited) Then Throw New InvalidOperationException("a stand-in did not start")
             Thread.Sleep(20)
         End While
     End Sub

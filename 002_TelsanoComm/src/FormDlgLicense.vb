@@ -66,12 +66,12 @@ Public Class FormDlgLicense
             message = "Entered License Key is not right.    "
             MessageBox.Show(message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
-            ' Clearing the result cancels the close that the button's Yes result would cause, so
-            ' the dialog stays open.
-            DialogResult = DialogResult.None
+            ' The button itself carries no result (a runtime may close the dialog as soon as a
+            ' result is set), so the dialog stays open; only the right key closes it with Yes.
             textLicenseKey.Clear()
             textLicenseKey.Focus()
-
+        Else
+            DialogResult = DialogResult.Yes
         End If
     End Sub
 

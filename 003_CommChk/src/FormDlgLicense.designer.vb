@@ -105,7 +105,6 @@ Namespace CommChk
             '
             'buttonRegister
             '
-            Me.buttonRegister.DialogResult = System.Windows.Forms.DialogResult.Yes
             Me.buttonRegister.FlatStyle = System.Windows.Forms.FlatStyle.System
             Me.buttonRegister.Location = New System.Drawing.Point(285, 250)
             Me.buttonRegister.Name = "buttonRegister"

@@ -50,11 +50,12 @@ Namespace CommChk
             If (textLicenseKey.Text <> _licenseKey) Then
                 Dim msg As String = "Entered License Key is not right.    "
                 MessageBox.Show(msg, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                ' Cancels the close that the button's DialogResult.Yes would trigger, so the
-                ' dialog stays open for another try.
-                Me.DialogResult = DialogResult.None
+                ' The button itself carries no result (a runtime may close the dialog as soon as
+                ' a result is set), so the dialog stays open for another try.
                 textLicenseKey.Clear()
                 textLicenseKey.Focus()
+            Else
+                Me.DialogResult = DialogResult.Yes
             End If
         End Sub
 

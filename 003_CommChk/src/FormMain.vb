@@ -658,7 +658,9 @@ End Structure
 					' Nothing to do
 				Case DialogResult.Cancel
 					_immediateCloseRequested = True
-					Me.Close()
+					' Closed once Application.Run has shown the form: a form closed inside its own
+					' Load breaks Application.Run under Mono.
+					Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
 			End Select
 		End If
 
