@@ -41,7 +41,7 @@ Friend Class Script
                            Dim target As Button = FindDialogButton(button, dialog)
                            If target Is Nothing Then Return False
                            Dim text As Object = Ui.Member(dialog, "msgbox_text")
-                           Messages.Add(If(text, String.Join(" ", {dialog.Text}.Concat(Ui.AllControls(dialog).OfType(Of Label)().Select(Function(l) l.Text)))).ToString())
+                           Messages.Add(If(text, String.Join(" ", {dialog.Text}.Concat(Ui.AllControls(dialog).OfType(Of Label)().Select(Function(l) l.Text).Where(Function(t) t <> "")))).ToString())
                            press(target)
                            Return True
                        End Function)
@@ -265,7 +265,7 @@ Friend Module StandIns
         _started = New List(Of Process) From {
             Process.Start("socat", String.Format("pty,raw,echo=0,link={0}/COM1 pty,raw,echo=0,link={0}/COM2", Folder)),
             Process.Start("nginx", String.Format("-p {0}/updates -c {1}", Folder, conf))}
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub(s, e) _started.ForEach(Sub(p) p.Kill())
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub(s, e) _started.ForEach(Sub(p) p.Kill())
         While Not (File.Exists(Path.Combine(Folder, "COM1")) AndAlso File.Exists(Path.Combine(Folder, "COM2")) AndAlso File.Exists(Path.Combine(Folder, "updates/update-server.pid")))
             If _started.Any(Function(p) p.HasExited) Then Throw New InvalidOperationException("a stand-in did not start")
             Thread.Sleep(20)
