@@ -184,7 +184,10 @@ int SetCommState(void *handle, DCB *dcb)
         tio.c_cflag |= CRTSCTS;
     if (ioctl(fdOf(p), TCSETS2, &tio) != 0 || ioctl(fdOf(p), TCGETS2, &check) != 0)
         return 0;
-    /* The tty must have taken every setting, else the port cannot do it. */
+    /* The tty must have taken every setting, else the port cannot do it. A pseudo-terminal's
+     * driver keeps no data bits or parity: it always carries whole bytes, as a virtual wire. */
+    if (p->loopback)
+        mask &= ~(CSIZE | PARENB | PARODD | CMSPAR);
     if ((check.c_cflag & mask) != (tio.c_cflag & mask) || check.c_ospeed != dcb->BaudRate)
         return 0;
     dtrControl = (dcb->fBitFields >> 4) & 3;

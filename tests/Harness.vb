@@ -34,6 +34,15 @@ Friend Class Script
         Return Me
     End Function
 
+    ''' <summary>Lets the program run on for a while, its loop included.</summary>
+    Public Function Pause(ByVal milliseconds As Integer) As Script
+        Dim until As Date = Nothing
+        Return WaitFor(Function()
+                           If until = Nothing Then until = Date.Now.AddMilliseconds(milliseconds)
+                           Return until <= Date.Now
+                       End Function)
+    End Function
+
     ''' <summary>Waits for a modal dialog with this button, keeps its message and clicks it.</summary>
     Public Function Answer(ByVal button As String) As Script
         _steps.Enqueue(Function()
@@ -114,7 +123,8 @@ Friend Class Script
         _steps.Clear()
         For Each form As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
             If form.Modal Then form.DialogResult = DialogResult.Cancel
-            If Ui.Member(form, "_connected") IsNot Nothing Then Ui.SetMember(form, "_connected", False)
+            Dim connect As CheckBox = TryCast(Ui.Member(form, "checkConnect"), CheckBox)
+            If connect IsNot Nothing Then connect.Checked = False
         Next
     End Sub
 
@@ -222,8 +232,15 @@ Friend Class App
     Public Sub TypeText(ByVal name As String, ByVal text As String)
         Box(name).Focus()
         Box(name).Text = text
-        Ctl(Of Control)("buttonUpdateR").Focus()
+        Ctl(Of Control)("buttonFormatW").Focus()
     End Sub
+
+    ''' <summary>Picks the port and checks Connect, whose loop then holds the thread.</summary>
+    Public Function Connect(Optional ByVal port As Integer = 1) As Script
+        Return Script.Do(Sub() Combo("comboPort").SelectedIndex = port) _
+            .Start(Sub() Check("checkConnect").Checked = True) _
+            .WaitFor(Function() CBool(Item("_connected")))
+    End Function
 
     Public Sub Click(ByVal name As String)
         Dim target As Object = Ui.Member(Form, name)
@@ -243,6 +260,7 @@ Friend Class App
             Form.Close()
         End If
         Form.Dispose()
+        StandIns.ClosePeer()
     End Sub
 End Class
 
@@ -252,6 +270,7 @@ End Class
 ''' </summary>
 Friend Module StandIns
     Private _started As List(Of Process)
+    Private _peer As Telsano.Comm.AwComm
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "commchk-tests-" & Process.GetCurrentProcess().Id)
     ''' <summary>Where the update server finds http://www.serialtools.example/en/update/ files.</summary>
     Public ReadOnly UpdateFolder As String = Path.Combine(Folder, "updates/en/update")
@@ -274,9 +293,15 @@ Friend Module StandIns
 
     ''' <summary>The far end of the null-modem pair, through the program's own AwComm.</summary>
     Public Function Peer(ByVal port As Byte) As Telsano.Comm.AwComm
-        Dim comm As New Telsano.Comm.AwComm()
-        comm.TimeOut = 200
-        Assert.True(comm.OpenPort(port))
-        Return comm
+        ClosePeer()
+        _peer = New Telsano.Comm.AwComm()
+        _peer.TimeOut = 200
+        Assert.True(_peer.OpenPort(port))
+        Return _peer
     End Function
+
+    Public Sub ClosePeer()
+        If _peer IsNot Nothing Then _peer.ClosePort()
+        _peer = Nothing
+    End Sub
 End Module
