@@ -15,10 +15,14 @@ Public Class SettingsTests
             For index As Integer = 0 To saved - 1
                 app.Combo(Combos(index)).SelectedIndex = chosen(index)
             Next
+            ' Closed while connected: TelsanoComm here with its thread, CommChk with none.
             app.Script.Start(Sub() app.Form.Close()).Answer("Cancel") _
                 .Do(Sub() stillOpen = app.Form.Visible AndAlso Not File.ReadAllText(App.IniPath).Contains("Port=")) _
+                .Start(Sub() app.Check("checkConnect").Checked = True) _
+                .WaitFor(Function() CBool(app("_connected"))) _
                 .Start(Sub() app.Form.Close()).Answer("OK") _
                 .WaitFor(Function() app.Form.IsDisposed).Run()
+            Assert.Equal(2, app.Script.Messages.Count)
         End Using
         Assert.True(stillOpen)
         Using app As New App(program, prepared:=True)
@@ -42,7 +46,7 @@ Public Class SettingsTests
     <Fact>
     Public Sub IniMatchesNamesInAnyCaseAndKeepsTheRestOfTheFile()
         Dim file As String = Path.GetTempFileName()
-        IO.File.WriteAllText(file, "; settings" & vbLf & "[Other]" & vbLf & "Port=7" & vbLf & "[user]" & vbLf & " port = 3 " & vbLf & "Mode=1" & vbLf)
+        IO.File.WriteAllText(file, "; settings" & vbLf & "[Other]" & vbLf & "Port=7" & vbLf & " [user] " & vbLf & " port = 3 " & vbLf & "Mode=1" & vbLf & "[Last]" & vbLf)
         Dim ini As New Telsano.Setting.AwIni(file)
         Assert.Equal("3", ini.GetValue("User", "PORT", "0"))
         Assert.Equal("x", ini.GetValue("User", "Missing", "x"))
@@ -50,7 +54,7 @@ Public Class SettingsTests
         ini.WriteValue("User", "Port", "4")
         ini.WriteValue("User", "Baud", "9")
         ini.WriteValue("New", "Key", "v")
-        Assert.Equal({"; settings", "[Other]", "Port=7", "[user]", "Baud=9", "Port=4", "Mode=1", "[New]", "Key=v"}, IO.File.ReadAllLines(file))
+        Assert.Equal({"; settings", "[Other]", "Port=7", " [user] ", "Port=4", "Mode=1", "Baud=9", "[Last]", "[New]", "Key=v"}, IO.File.ReadAllLines(file))
         Assert.Equal("d", New Telsano.Setting.AwIni(file & ".absent").GetValue("User", "Port", "d"))
         IO.File.Delete(file)
     End Sub

@@ -31,7 +31,7 @@ Namespace Global.Telsano.Setting
         Public Function GetValue(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
             Dim lines As List(Of String) = readLines()
             Dim index As Integer = findLine(lines, section, key)
-            If index < 0 OrElse lines(index).StartsWith("[") Then
+            If index < 0 OrElse isSection(lines(index)) Then
                 Return defaultValue
             End If
             Return lines(index).Substring(lines(index).IndexOf("="c) + 1).Trim()
@@ -46,7 +46,11 @@ Namespace Global.Telsano.Setting
             If index < 0 Then
                 lines.Add("[" & section & "]")
                 lines.Add(key & "=" & value)
-            ElseIf lines(index).StartsWith("[") Then
+            ElseIf isSection(lines(index)) Then
+                ' A new key goes after the last line of its section.
+                Do While index + 1 < lines.Count AndAlso Not isSection(lines(index + 1))
+                    index += 1
+                Loop
                 lines.Insert(index + 1, key & "=" & value)
             Else
                 lines(index) = key & "=" & value
@@ -70,7 +74,7 @@ Namespace Global.Telsano.Setting
             Dim index As Integer
             For index = 0 To lines.Count - 1
                 Dim line As String = lines(index).Trim()
-                If line.StartsWith("[") AndAlso line.EndsWith("]") Then
+                If isSection(line) Then
                     inSection = String.Equals(line.Substring(1, line.Length - 2).Trim(), section, StringComparison.OrdinalIgnoreCase)
                     If inSection AndAlso header < 0 Then
                         header = index
@@ -82,6 +86,11 @@ Namespace Global.Telsano.Setting
                 End If
             Next
             Return header
+        End Function
+
+        Private Shared Function isSection(ByVal line As String) As Boolean
+            line = line.Trim()
+            Return line.StartsWith("[") AndAlso line.EndsWith("]")
         End Function
 
     End Class

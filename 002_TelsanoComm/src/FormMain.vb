@@ -102,7 +102,8 @@ Partial Public Class FormMain : Inherits System.Windows.Forms.Form
     Private _startTicks_LW As Long
     Private _wroteCount_LW As Integer = 0
     ''' <summary>
-    ''' Set only when the license dialog is cancelled, so FormClosing skips its confirmation.
+    ''' Set when the license dialog is cancelled, or when a confirmed close waits for the
+    ''' communication loop to end, so FormClosing skips its confirmation.
     ''' </summary>
     Private _immediateCloseRequested As Boolean = False
     ' Fonts.
@@ -827,6 +828,16 @@ ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs _
             End If
         End If
 
+        ' Without a thread the communication loop runs inside Connect's handler on this thread, and
+        ' a form closed inside the loop's DoEvents leaves Mono's message loop running: so Disconnect
+        ' comes first, and the handler closes the form once the loop has ended.
+        If _connected AndAlso _threadBCL Is Nothing Then
+            _immediateCloseRequested = True
+            e.Cancel = True
+            checkConnect.Checked = False
+            Exit Sub
+        End If
+
         ' COM port open or close.
         checkConnect.Checked = False
         ' Save user settings.
@@ -1508,6 +1519,8 @@ ByVal sender As System.Object, ByVal e As System.EventArgs _
                     ' Without a thread this call does not return until _connected is cleared,
                     ' through DoEvents, by unchecking Connect or by closing the form.
                     beginCommLoop()
+                    ' A close asked for meanwhile was put off until the loop had ended.
+                    If _immediateCloseRequested Then Me.Close()
                 End If
             Else
                 _connected = False

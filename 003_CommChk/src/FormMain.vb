@@ -678,7 +678,8 @@ End Structure
 		ByVal e As System.ComponentModel.CancelEventArgs) _
 		Handles MyBase.Closing
 
-		' Set when the licence dialog was cancelled in Load, so the form closes without asking.
+		' Set when the licence dialog was cancelled in Load, or when a confirmed close waits for the
+		' comm loop to end, so the form closes without asking.
 		If _immediateCloseRequested = False Then
 			Dim message As String
 			Dim mbResult As DialogResult
@@ -692,6 +693,16 @@ End Structure
 				e.Cancel = True
 				Return
 			End If
+		End If
+
+		' While connected, the comm loop runs inside Connect's handler on this thread, and a form
+		' closed inside the loop's DoEvents leaves Mono's message loop running: so Disconnect comes
+		' first, and the handler closes the form once the loop has ended.
+		If _connected = True Then
+			_immediateCloseRequested = True
+			e.Cancel = True
+			checkConnect.Checked = False
+			Return
 		End If
 
 		' Unchecking runs checkConnect_CheckedChanged, which clears _connected and closes the port
@@ -1056,6 +1067,8 @@ End Structure
 				' That inner call closes the port and clears _connected, and the outer loop then
 				' exits.
 				beginCommLoop()
+				' A close asked for meanwhile was put off until the loop had ended.
+				If _immediateCloseRequested Then Me.Close()
 			Else
 				_connected = False
 				' Unchecking re-enters this handler. _connected is already False, so nothing is
