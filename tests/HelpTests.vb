@@ -24,9 +24,9 @@ Public Class HelpTests
     Public Sub CheckLatestReleaseComparesTheServersVersionWithItsOwn()
         Dim own As New Version(OwnVersion)
         Dim newer As String = New Version(own.Major + 1, 0).ToString()
-        Dim name As String = AppValue.UpdateCheckId.ToString().ToLower() & ".txt"
         Dim answers As New List(Of String)()
         Using app As New App(App.TelsanoComm)
+            Dim name As String = AppValue.UpdateCheckId.ToString().ToLower() & ".txt"
             Dim check = Sub(content As String, button As String)
                             Dim served As String = Path.Combine(StandIns.UpdateFolder, name)
                             If content Is Nothing Then File.Delete(served) Else File.WriteAllText(served, "[Data]" & vbLf & content)
