@@ -162,7 +162,7 @@ int SetCommState(void *handle, DCB *dcb)
     int dtrControl, rtsControl;
 
     if (p == NULL || dcb == NULL || dcb->BaudRate == 0 || dcb->ByteSize < 5 || dcb->ByteSize > 8
-        || dcb->Parity > 4 || dcb->StopBits > 2)
+        || dcb->Parity > 4 || dcb->StopBits > 2 || dcb->XonChar == dcb->XoffChar)
         return 0;
     /* 1.5 stop bits go with 5 data bits only, and 2 stop bits never do. */
     if ((dcb->StopBits == 1 && dcb->ByteSize != 5) || (dcb->StopBits == 2 && dcb->ByteSize == 5))
@@ -175,9 +175,8 @@ int SetCommState(void *handle, DCB *dcb)
     tio.c_iflag &= ~(INPCK | IXON | IXOFF);
     tio.c_iflag |= (dcb->fBitFields & 0x2 ? INPCK : 0) | (dcb->fBitFields & 0x100 ? IXON : 0)
                  | (dcb->fBitFields & 0x200 ? IXOFF : 0);
-    /* A DCB that leaves both XON/XOFF characters at 0 gets the usual DC1 and DC3. */
-    tio.c_cc[VSTART] = dcb->XonChar != dcb->XoffChar ? dcb->XonChar : 0x11;
-    tio.c_cc[VSTOP] = dcb->XonChar != dcb->XoffChar ? dcb->XoffChar : 0x13;
+    tio.c_cc[VSTART] = dcb->XonChar;
+    tio.c_cc[VSTOP] = dcb->XoffChar;
     p->ctsFlow = (dcb->fBitFields & 0x4) != 0;
     p->dsrFlow = (dcb->fBitFields & 0x8) != 0;
     if (p->ctsFlow && !p->loopback)

@@ -156,6 +156,28 @@ Public Class SerialTests
     End Sub
 
     <Fact>
+    Public Sub ThreadOnSendsWhatIsQueuedWhileTheLoopIsStillWriting()
+        Dim got As Byte() = Nothing
+        Using app As New App(App.TelsanoComm)
+            Dim peer = StandIns.Peer(2)
+            app.Combo("comboThread").SelectedIndex = 1
+            ' RTS/CTS with RTS off holds the loop in its write until RTS is switched on.
+            app.Combo("comboHandShake").SelectedIndex = 2
+            app.Connect() _
+                .Do(Sub() app.TypeText("textDataW", "41")) _
+                .Do(Sub() app.Click("buttonWrite")) _
+                .Pause(200) _
+                .Do(Sub() app.TypeText("textDataW", "42")) _
+                .Do(Sub() app.Click("buttonWrite")) _
+                .Do(Sub() app.Check("checkRts").Checked = True) _
+                .WaitFor(peerRead(peer, 2)) _
+                .Do(Sub() got = peer.ReadBinary()) _
+                .Do(Sub() app.Check("checkConnect").Checked = False).Run()
+        End Using
+        Assert.Equal(New Byte() {&H41, &H42}, got)
+    End Sub
+
+    <Fact>
     Public Sub ContinuousSendWrapsFromMinimumToMaximumOnlyWhileItsConditionHolds()
         Dim got As Byte() = Nothing
         Dim held As New List(Of Integer)()
@@ -187,6 +209,16 @@ Public Class SerialTests
                     .WaitFor(peerRead(peer, 1)) _
                     .Do(Sub() continuous(False))
             Next
+            ' A run of some minutes: the pacing's tick count passes the range of an Integer.
+            app.Script.Pause(100) _
+                .Do(Sub() peer.ClearReadBuffer()) _
+                .Do(Sub()
+                        continuous(True)
+                        Ui.SetMember(app.Form, "_wroteCount_LW", 300000)
+                        Ui.SetMember(app.Form, "_startTicks_LW", Date.Now.AddMinutes(-10).Ticks)
+                    End Sub) _
+                .WaitFor(peerRead(peer, 1)) _
+                .Do(Sub() continuous(False))
             app.Script.Do(Sub() app.Combo("comboMin").SelectedIndex = &H20) _
                 .Start(Sub() continuous(True)).Answer("OK") _
                 .Do(Sub() checkedAfterMessage = app.Check("checkContinuous").Checked) _

@@ -236,6 +236,9 @@ Public Class AwComm
         ' Both limits are 256 bytes, used by XON/XOFF flow control.
         _dcb.XonLim = &H100
         _dcb.XoffLim = &H100
+        ' XON is DC1 and XOFF is DC3. SetCommState fails when the two are the same.
+        _dcb.XonChar = &H11
+        _dcb.XoffChar = &H13
     End Sub
 #End Region
 
@@ -647,6 +650,10 @@ Public Class AwComm
         If (_portNumber <= 0) Then
             Return False
         End If
+        ' A port still open is closed first, so its handle is not lost.
+        If _handle <> IntPtr.Zero Then
+            Me.ClosePort()
+        End If
         ' The \\.\ prefix lets COM10 and higher open as well as COM1-9. A share mode of 0
         ' opens the port exclusively, so the call fails if another handle holds it.
         _handle = CreateFile("\\.\COM" + Me._portNumber.ToString(), GENERIC_READ Or GENERIC_WRITE, 0, 0, OPEN_EXISTING, 0, IntPtr.Zero)
@@ -703,6 +710,7 @@ Public Class AwComm
         Dim ret As Integer
         ' Returns False if the handle is not open or already closed.
         ret = CloseHandle(_handle)
+        _handle = IntPtr.Zero
         If ret Then
             Return True
         Else

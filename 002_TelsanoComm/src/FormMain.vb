@@ -89,10 +89,12 @@ Partial Public Class FormMain : Inherits System.Windows.Forms.Form
     Private _textChanged_W As Boolean = False
     Private _textChanged_R As Boolean = False
     ''' <summary>
-    ''' Hands data from buttonWrite to the loop, which sends it and sets it back to Nothing. A
-    ''' second Send before that appends to it.
+    ''' Hands data from buttonWrite to the loop, which takes it, sets it back to Nothing and sends
+    ''' it. A second Send before that appends to it. Both sides hold _lockWaiting_W, since with
+    ''' Thread ON the loop runs on its own thread.
     ''' </summary>
     Private _bytesWaiting_W As Byte()
+    Private _lockWaiting_W As New Object()
     Private _autoUpdateEnabled_R As Boolean = False
     Private _enabled_LW As Boolean = False
     Private _conditionIndex_LW As Integer = 0
@@ -100,7 +102,7 @@ Partial Public Class FormMain : Inherits System.Windows.Forms.Form
     Private _maxValue_LW As Byte = PORT_NUM_MAX
     Private _currentValue_LW As Byte = 0
     Private _startTicks_LW As Long
-    Private _wroteCount_LW As Integer = 0
+    Private _wroteCount_LW As Long = 0
     ''' <summary>
     ''' Set when the license dialog is cancelled, or when a confirmed close waits for the
     ''' communication loop to end, so FormClosing skips its confirmation.
@@ -283,9 +285,13 @@ Partial Public Class FormMain : Inherits System.Windows.Forms.Form
             Application.DoEvents()
 
             ' Write the waiting data.
-            If (_bytesWaiting_W IsNot Nothing) Then
-                _comm.WriteBinary(_bytesWaiting_W)
+            Dim tmpWaiting As Byte()
+            SyncLock _lockWaiting_W
+                tmpWaiting = _bytesWaiting_W
                 _bytesWaiting_W = Nothing
+            End SyncLock
+            If (tmpWaiting IsNot Nothing) Then
+                _comm.WriteBinary(tmpWaiting)
             Else
                 ' Sleeps only when nothing was queued, so queued data is not delayed.
                 Thread.Sleep(1)
@@ -307,13 +313,16 @@ Partial Public Class FormMain : Inherits System.Windows.Forms.Form
                     appendText_OnThread(textDataR, convRead)
                 End If
                 ' _sbBuff_R keeps all received text even while auto update is off. Update and the
-                ' auto update checkbox copy it to the box.
-                _sbBuff_R.Append(convRead)
-                ' Marks the received text as newer than _bytesMain_R, so comboModeR_Enter rebuilds
-                ' the bytes from the text before a mode change.
-                _textChanged_R = True
-                ' Setup the length on receive count.
-                _bytesLen_R += getArrayLength(binRead)
+                ' auto update checkbox copy it to the box. With Thread ON, they and Clear run on
+                ' the form's thread, so the buffer and the count change under its lock.
+                SyncLock _sbBuff_R
+                    _sbBuff_R.Append(convRead)
+                    ' Marks the received text as newer than _bytesMain_R, so comboModeR_Enter
+                    ' rebuilds the bytes from the text before a mode change.
+                    _textChanged_R = True
+                    ' Setup the length on receive count.
+                    _bytesLen_R += getArrayLength(binRead)
+                End SyncLock
             End If
 
             ' Check the permission of looping write.
@@ -1120,15 +1129,19 @@ ByVal sender As System.Object, ByVal e As System.EventArgs _
             response = CType(request.GetResponse(), HttpWebResponse)
             input = response.GetResponseStream()
             output = New FileStream(updateFilepath, System.IO.FileMode.Create, System.IO.FileAccess.Write)
-            Do
-                buff = input.ReadByte()
-                If buff = -1 Then
-                    Exit Do
-                End If
-                output.WriteByte(CByte(buff))
-            Loop
-            output.Close()
-            input.Close()
+            Try
+                Do
+                    buff = input.ReadByte()
+                    If buff = -1 Then
+                        Exit Do
+                    End If
+                    output.WriteByte(CByte(buff))
+                Loop
+            Finally
+                ' Also closed when the download breaks off, so the file can be deleted below.
+                output.Close()
+                input.Close()
+            End Try
             ' Compare the update data.
             Dim currentVersion As System.Version
 
@@ -1216,6 +1229,8 @@ ByVal sender As System.Object, ByVal e As System.EventArgs _
         Dim dlg As FormDlgAbout
         dlg = New FormDlgAbout()
         dlg.ShowDialog(Me)
+        ' A dialog shown with ShowDialog is hidden, not disposed, when it closes.
+        dlg.Dispose()
     End Sub
 
     ''' <summary>
@@ -1303,10 +1318,12 @@ ByVal sender As System.Object, ByVal e As System.EventArgs _
         Cursor.Current = Cursors.WaitCursor
         ' Release a buffer of the receive data.
         _bytesMain_R = Nothing
-        _bytesLen_R = 0
-        textDataR.Clear()
-        ' Release a buffer for string of receive data.
-        _sbBuff_R.Length = 0
+        SyncLock _sbBuff_R
+            _bytesLen_R = 0
+            textDataR.Clear()
+            ' Release a buffer for string of receive data.
+            _sbBuff_R.Length = 0
+        End SyncLock
         ' Clear the communication buffer.
         _comm.ClearReadBuffer()
         ' Setup the data size on counter.
@@ -1356,16 +1373,18 @@ ByVal sender As System.Object, ByVal e As System.EventArgs _
                 tmpWrite(length + 1) = &HA
         End Select
         ' Wait the write data to the communication loop.
-        If _bytesWaiting_W Is Nothing Then
-            _bytesWaiting_W = tmpWrite
-        Else
-            ' Data the loop has not sent yet is kept and the new data appended. Three bytes
-            ' waiting plus two new gives five, with the new ones copied from offset 3.
-            Dim waitingLength As Integer
-            waitingLength = getArrayLength(_bytesWaiting_W)
-            _bytesWaiting_W = getNewLengthArray(_bytesWaiting_W, waitingLength + getArrayLength(tmpWrite))
-            tmpWrite.CopyTo(_bytesWaiting_W, waitingLength)
-        End If
+        SyncLock _lockWaiting_W
+            If _bytesWaiting_W Is Nothing Then
+                _bytesWaiting_W = tmpWrite
+            Else
+                ' Data the loop has not taken yet is kept and the new data appended. Three bytes
+                ' waiting plus two new gives five, with the new ones copied from offset 3.
+                Dim waitingLength As Integer
+                waitingLength = getArrayLength(_bytesWaiting_W)
+                _bytesWaiting_W = getNewLengthArray(_bytesWaiting_W, waitingLength + getArrayLength(tmpWrite))
+                tmpWrite.CopyTo(_bytesWaiting_W, waitingLength)
+            End If
+        End SyncLock
     End Sub
 
     ''' <summary>
@@ -1377,7 +1396,9 @@ ByVal sender As System.Object, ByVal e As System.EventArgs _
     Private Sub buttonUpdateR_Click( _
 ByVal sender As System.Object, ByVal e As System.EventArgs _
 ) Handles buttonUpdateR.Click
-        textDataR.Text = _sbBuff_R.ToString()
+        SyncLock _sbBuff_R
+            textDataR.Text = _sbBuff_R.ToString()
+        End SyncLock
     End Sub
 
     ''' <summary>
@@ -1398,7 +1419,9 @@ ByVal sender As System.Object, ByVal e As System.EventArgs _
         ' Is the auto update receive ?
         _autoUpdateEnabled_R = checkAutoUpdateR.Checked
         ' Update a text.
-        textDataR.Text = _sbBuff_R.ToString()
+        SyncLock _sbBuff_R
+            textDataR.Text = _sbBuff_R.ToString()
+        End SyncLock
         ' The update is disable, if that is auto update of the checkbox check on.
         buttonUpdateR.Enabled = Not checkAutoUpdateR.Checked
     End Sub

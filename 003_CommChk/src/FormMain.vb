@@ -794,6 +794,8 @@ End Structure
 
 		Dim dlgAbout As New FormDlgAbout()
 		dlgAbout.ShowDialog(Me)
+		' A dialog shown with ShowDialog is hidden, not disposed, when it closes.
+		dlgAbout.Dispose()
 	End Sub
 #End Region ' Event Processing:Menu
 
