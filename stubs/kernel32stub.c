@@ -1,15 +1,15 @@
 /*
  * Serial port stand-in for kernel32.dll (a stand-in, not the Windows library).
  *
- * AwComm (002_TelsanoComm/src/AwComm.vb) drives a serial port through the Win32 functions of
- * kernel32.dll, which does not exist off Windows. Under Mono a dllmap in 002's App.config sends
- * kernel32.dll to this library, which does the same work on a tty, with AwComm's signatures and
- * the Win32 layouts of DCB, COMMTIMEOUTS and COMSTAT:
+ * AwComm (src/TelsanoComm/AwComm.vb) drives a serial port through the Win32 functions of
+ * kernel32.dll, which does not exist off Windows. Under Mono a dllmap in TelsanoComm's App.config
+ * sends kernel32.dll to this library, which does the same work on a tty, with AwComm's signatures
+ * and the Win32 layouts of DCB, COMMTIMEOUTS and COMSTAT:
  *   "\\.\COMn" opens the tty named COMn in the folder that COMM_PORT_DIR names; a port that is not
  *   there, or that is open already (share mode 0), fails as on Windows.
  *   A tty with no modem lines (a pseudo-terminal) is wired as a loopback plug: CTS follows the
  *   port's own RTS, DSR its own DTR, CD and RI are off.
- * Built by gcc into the programs' output folders (see 002_TelsanoComm/src/TelsanoComm.vbproj).
+ * Built by gcc into the programs' output folders (see src/TelsanoComm/TelsanoComm.vbproj).
  */
 #include <asm/termios.h>
 #include <errno.h>
