@@ -126,10 +126,8 @@ End Structure
 	'  Sub: Set up controls
 	'--------------------------------------------------------------------------------
 	Private Sub setupControls()
-		Dim isOpen As Boolean = True
 		Dim fontNew As Font
 		Dim i As Integer
-		Dim itemText As String = ""
 		'----- Setup Port -----
 		Me.comboPort.Items.Clear()
 		Me.comboPort.Items.Add("----")
@@ -138,7 +136,7 @@ End Structure
 		' does not appear.
 		For i = 1 To PORT_NUM_MAX
 		  _comm.PortNumber = CByte(i)
-			If _comm.OpenPort() = isOpen Then
+			If _comm.OpenPort() Then
 				Me.comboPort.Items.Add("COM" & i.ToString)
 				_comm.ClosePort()
 			End If
@@ -246,16 +244,12 @@ End Structure
 	'  Sub: Start to communicate with serial port
 	'--------------------------------------------------------------------------------
 	Private Sub beginCommLoop()
-		Dim isOpen As Boolean = True
-		Dim isConnected As Boolean = True
-		Dim bytesNull(0) As Byte
 		Dim bytesTransfer() As Byte
 		Dim txtTransfer As String
-		Dim countEmptySleep As Integer = CInt(10000000.0 / _comm.BaudRate) * 10
 
 		' This loop runs on the UI thread. DoEvents keeps the form responsive and is how Send,
 		' Disconnect and form closing reach their handlers while connected.
-		While _connected = isConnected
+		While _connected
 			Application.DoEvents()
 			'----------------------------------------
 			' Write Data to Serial Port
@@ -272,15 +266,15 @@ End Structure
 			'----------------------------------------
 			' Read Data from Serial Port
 			'----------------------------------------
-			If 0 < _comm.ReadBufferDataSize AndAlso _connected = isConnected Then
+			If 0 < _comm.ReadBufferDataSize AndAlso _connected Then
 				bytesTransfer = _comm.ReadBinary()
 				' True continues the line position from _sbBuff_R, so successive chunks join into
 				' one evenly wrapped text.
 				txtTransfer = convertToText(bytesTransfer, _mode_R, True)
 
-				' isConnected is just True here. With auto update off, received text goes only
-				' into _sbBuff_R until Update is pressed.
-				If _autoUpdateEnabled_R = isConnected Then
+				' With auto update off, received text goes only into _sbBuff_R until Update is
+				' pressed.
+				If _autoUpdateEnabled_R Then
 					appendText_OnThread(Me.textDataR, txtTransfer)
 				End If
 
@@ -388,13 +382,11 @@ End Structure
 		Dim numData As Integer
 		Dim i As Integer
 		Dim sb As System.Text.StringBuilder
-		Dim bytesTemp() As Byte
 		
 		numData = getArrayLength(srcBytes)
 		If numData = 0 Then Return ""
 
 		sb = New System.Text.StringBuilder()
-		bytesTemp = New Byte(0) {}
 		linePos = 0
 
 		Select Case destMode
@@ -491,7 +483,6 @@ End Structure
 	'  Sub: Refresh Control status
 	'--------------------------------------------------------------------------------
 	Private Sub setupCommStateMonitor()
-		Dim isOn As Boolean = True
 		Dim textCts As String
 		Dim textDsr As String
 
@@ -499,7 +490,7 @@ End Structure
 			Return
 		End If
 
-		If _comm.Cts = isOn Then
+		If _comm.Cts Then
 			textCts = "CTS- ON"
 		Else
 			textCts = "CTS-OFF"
@@ -507,7 +498,7 @@ End Structure
 
 		setControlText_OnThread(Me.labelCts, textCts)
 
-		If _comm.Dsr = isOn Then
+		If _comm.Dsr Then
 			textDsr = "DSR- ON"
 		Else
 			textDsr = "DSR-OFF"
@@ -987,9 +978,7 @@ End Structure
 		ByVal e As EventArgs) _
 		Handles checkAutoUpdateR.CheckedChanged
 
-		Dim isOn As Boolean = True
-
-		If Me.checkAutoUpdateR.Checked = isOn Then
+		If Me.checkAutoUpdateR.Checked Then
 			Me.checkAutoUpdateR.Font = _fontBold
 		Else
 			Me.checkAutoUpdateR.Font = _fontRegular
@@ -1014,16 +1003,13 @@ End Structure
 		ByVal e As EventArgs) _
 		Handles checkConnect.CheckedChanged
 		
-		Dim isOn As Boolean = True
-		Dim isOpen As Boolean
-
-		If checkConnect.Checked = isOn Then
+		If checkConnect.Checked Then
 			Me.checkConnect.Font = _fontBold
 		Else
 			Me.checkConnect.Font = _fontRegular
 		End If
 
-		If checkConnect.Checked = isOn Then
+		If checkConnect.Checked Then
 			Dim strport As String = comboPort.Text
 			' Item text is "COMn", so Substring(3) leaves the number, e.g. "COM12" gives 12. The
 			' placeholder never gets here because Connect is disabled at index 0.
@@ -1037,9 +1023,7 @@ End Structure
 			_comm.StopBits = CType(comboStopBits.SelectedIndex, Telsano.Comm.AwStopBits)
 			_comm.Handshake = CType(comboHandShake.SelectedIndex, Telsano.Comm.AwHandshake)
 			_comm.TimeOut = Integer.Parse(comboTimeOut.Text)
-			isOpen = _comm.OpenPort()
-
-			If isOpen = isOn Then
+			If _comm.OpenPort() Then
 				_connected = True
 				' RTS and DTR are applied from the checkboxes, which can be toggled before
 				' connecting.
@@ -1079,7 +1063,7 @@ End Structure
 			End If
 		Else
 			' Only a successful connection has anything to undo.
-			If _connected = isOn Then
+			If _connected Then
 				_connected = False
 				_comm.ClosePort()
 				Me.comboPort.Enabled = True
@@ -1109,9 +1093,7 @@ End Structure
 		ByVal sender As Object, _
 		ByVal e As EventArgs) Handles checkRts.CheckedChanged
 
-		Dim isOn As Boolean = True
-
-		If Me.checkRts.Checked = isOn Then
+		If Me.checkRts.Checked Then
 			Me.checkRts.Font = _fontBold
 		Else
 			Me.checkRts.Font = _fontRegular
@@ -1131,9 +1113,7 @@ End Structure
 		ByVal sender As Object, _
 		ByVal e As EventArgs) Handles checkDtr.CheckedChanged
 
-		Dim isOn As Boolean = True
-
-		If Me.checkDtr.Checked = isOn Then
+		If Me.checkDtr.Checked Then
 			Me.checkDtr.Font = _fontBold
 		Else
 			Me.checkDtr.Font = _fontRegular
@@ -1154,18 +1134,18 @@ End Structure
 		ByVal e As EventArgs) _
 		Handles comboPort.SelectedIndexChanged
 
-		Dim isOn As Boolean
+		Dim enabled As Boolean
 		
 		' Index 0 is the placeholder, not a port.
 		If 0 < comboPort.SelectedIndex Then
-			isOn = True
+			enabled = True
 		Else
-			isOn = False
+			enabled = False
 		End If
 
-		Me.checkConnect.Enabled = isOn
-		Me.checkRts.Enabled = isOn
-		Me.checkDtr.Enabled = isOn
+		Me.checkConnect.Enabled = enabled
+		Me.checkRts.Enabled = enabled
+		Me.checkDtr.Enabled = enabled
 	End Sub
 
 #End Region ' Event Processing:Control
@@ -1181,11 +1161,9 @@ End Structure
 		ByVal sender As Object, _
 		ByVal e As EventArgs) Handles comboModeW.Enter
 
-		Dim isOn As Boolean = True
-
 		' Enter fires before SelectedIndexChanged, so edited text is parsed here with the old mode
 		' before the handler below re-renders it in the new one.
-		If _textChanged_W = isOn Then
+		If _textChanged_W Then
 			Cursor.Current = Cursors.WaitCursor
 			_bytesMain_W = convertToBinary(textDataW.Text, comboModeW.SelectedIndex)
 			_textChanged_W = False
@@ -1218,9 +1196,7 @@ End Structure
 		ByVal sender As Object, _
 		ByVal e As EventArgs) Handles comboModeR.Enter
 
-		Dim isOn As Boolean = True
-
-		If _textChanged_R = isOn Then
+		If _textChanged_R Then
 			Cursor.Current = Cursors.WaitCursor
 			_bytesMain_R = convertToBinary(textDataR.Text, comboModeR.SelectedIndex)
 			_textChanged_R = False
@@ -1283,11 +1259,9 @@ End Structure
 		ByVal e As EventArgs) _
 		Handles textDataR.Enter
 
-		Dim isOn As Boolean = True
-
 		' While receiving with auto update on, focus is pushed away so the text box cannot be
 		' edited under incoming data.
-		If _connected = isOn AndAlso Me.checkAutoUpdateR.Checked = isOn Then
+		If _connected AndAlso Me.checkAutoUpdateR.Checked Then
 			Me.checkAutoUpdateR.Focus()
 		Else
 			_compareText_R = Me.textDataR.Text
@@ -1299,10 +1273,8 @@ End Structure
 		ByVal e As EventArgs) _
 		Handles textDataR.Leave
 		
-		Dim isOn As Boolean = True
-
 		' Nothing could be edited in that state, so no reparse is needed.
-		If _connected = isOn AndAlso Me.checkAutoUpdateR.Checked = isOn Then
+		If _connected AndAlso Me.checkAutoUpdateR.Checked Then
 			Return
 		End If
 
