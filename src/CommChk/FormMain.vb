@@ -607,7 +607,7 @@ End Structure
 		_fontBold = New Font(Me.Font.Name, Me.Font.Size, FontStyle.Bold)
 		' Must be set before setupDataForConvert builds _ascii and before any ASCII text is
 		' parsed.
-		_charNull = Convert.ToString(Chr(128))
+		_charNull = Chr(128)
 		setupControls()
 
 		' A missing, non-numeric or out-of-range value throws and stops the restore at that combo.

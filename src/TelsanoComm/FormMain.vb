@@ -765,7 +765,7 @@ Partial Public Class FormMain : Inherits System.Windows.Forms.Form
         _fontRegular = New System.Drawing.Font(Me.Font.Name, Me.Font.Size, Drawing.FontStyle.Regular)
         _fontBold = New System.Drawing.Font(Me.Font.Name, Me.Font.Size, Drawing.FontStyle.Bold)
         ' Undefined code.
-        _charNull = Convert.ToString(Chr(&H80S))
+        _charNull = Chr(&H80)
         ' Setup control.
         setupControls()
         ' Read user settings.
