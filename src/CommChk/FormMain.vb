@@ -47,9 +47,6 @@ End Structure
 	Private Const ONE_M As Integer = 1024 * 1024
 	Private Const LINE_BYTES_HEX As Integer = 16
 	Private Const LINE_BYTES_DECIMAL As Integer = 12
-	''' <summary>
-	''' Also used as the highest byte value when filling the conversion tables.
-	''' </summary>
 	Private Const PORT_NUM_MAX As Integer = 255
 
 	' ================================================================================
@@ -59,11 +56,11 @@ End Structure
 	Private _ini As New Telsano.Setting.AwIni()
 	Private _sbBuff_R As New System.Text.StringBuilder()
 	''' <summary>
-	''' Lookup tables indexed by byte value 0 to PORT_NUM_MAX (255), filled by setupDataForConvert.
+	''' Lookup tables indexed by byte value 0 to 255, filled by setupDataForConvert.
 	''' </summary>
-	Private _hex() As String = New String(PORT_NUM_MAX + 1) {}
-	Private _decimal() As String = New String(PORT_NUM_MAX + 1) {}
-	Private _ascii() As String = New String(PORT_NUM_MAX + 1) {}
+	Private _hex() As String = New String(Byte.MaxValue + 1) {}
+	Private _decimal() As String = New String(Byte.MaxValue + 1) {}
+	Private _ascii() As String = New String(Byte.MaxValue + 1) {}
 	Private _charNull As String
 	Private _connected As Boolean = False
 
@@ -450,7 +447,7 @@ End Structure
 			' becomes "007". This keeps every entry a fixed width for the line arithmetic.
 			_hex(i) = bytesTemp(0).ToString("X2")
 			i += 1
-		Loop While i <= PORT_NUM_MAX
+		Loop While i <= Byte.MaxValue
 
 		'---------- Decimal ----------
 		i = 0
@@ -459,7 +456,7 @@ End Structure
 			bytesTemp(0) = CByte(i)
 			_decimal(i) = bytesTemp(0).ToString("D3")
 			i += 1
-		Loop While i <= PORT_NUM_MAX
+		Loop While i <= Byte.MaxValue
 
 		'---------- ASCII ----------
 		_ascii(0) = _charNull
@@ -476,7 +473,7 @@ End Structure
 		Do
 			_ascii(i) = _charNull
 			i += 1
-		Loop While i <= PORT_NUM_MAX
+		Loop While i <= Byte.MaxValue
 	End Sub
 
 	'--------------------------------------------------------------------------------

@@ -21,8 +21,7 @@ Partial Public Class FormMain : Inherits System.Windows.Forms.Form
     Private Const LINE_BYTES_HEX As Integer = 16
     Private Const LINE_BYTES_DECIMAL As Integer = 12
     ''' <summary>
-    ''' This is the highest COM number probed. It is also the top byte value FF, the last index of
-    ''' comboMin and comboMax, and the pattern's default maximum.
+    ''' This is the highest COM number probed.
     ''' </summary>
     Private Const PORT_NUM_MAX As Integer = 255
 #End Region
@@ -99,7 +98,7 @@ Partial Public Class FormMain : Inherits System.Windows.Forms.Form
     Private _enabled_LW As Boolean = False
     Private _conditionIndex_LW As Integer = 0
     Private _minValue_LW As Byte = 0
-    Private _maxValue_LW As Byte = PORT_NUM_MAX
+    Private _maxValue_LW As Byte = Byte.MaxValue
     Private _currentValue_LW As Byte = 0
     Private _startTicks_LW As Long
     Private _wroteCount_LW As Long = 0
@@ -242,7 +241,7 @@ Partial Public Class FormMain : Inherits System.Windows.Forms.Form
         End If
         comboModeR.SelectedIndex = 0
         ' Min./Max. of condition
-        For index = 0 To PORT_NUM_MAX
+        For index = 0 To Byte.MaxValue
             ' The index equals the byte value; index 10 gives "0x0A (010)". checkContinuous casts
             ' SelectedIndex straight to Byte.
             tmpText = "0x" & index.ToString("X2") & " (" & index.ToString("000") & ")"
@@ -250,7 +249,7 @@ Partial Public Class FormMain : Inherits System.Windows.Forms.Form
             comboMax.Items.Add(tmpText)
         Next
         comboMin.SelectedIndex = 0
-        comboMax.SelectedIndex = PORT_NUM_MAX
+        comboMax.SelectedIndex = Byte.MaxValue
         ' Condition.
         comboCondition.Items.Add("None")
         ' The order 0 to 4 matches the Select Case on _conditionIndex_LW in beginCommLoop.
@@ -787,7 +786,7 @@ Partial Public Class FormMain : Inherits System.Windows.Forms.Form
             comboModeR.SelectedIndex = Integer.Parse(_ini.GetValue(ini.User, ini.ModeR, "0"))
             comboMin.SelectedIndex = Integer.Parse(_ini.GetValue(ini.User, ini.Min, "0"))
             ' Max defaults to index 255, which is byte FF.
-            comboMax.SelectedIndex = Integer.Parse(_ini.GetValue(ini.User, ini.Max, PORT_NUM_MAX.ToString))
+            comboMax.SelectedIndex = Integer.Parse(_ini.GetValue(ini.User, ini.Max, Byte.MaxValue.ToString))
             comboCondition.SelectedIndex = Integer.Parse(_ini.GetValue(ini.User, ini.Condition, "0"))
         Catch
         End Try
