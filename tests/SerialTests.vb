@@ -140,7 +140,7 @@ Public Class SerialTests
             Dim peer = StandIns.Peer(2)
             app.Combo("comboThread").SelectedIndex = 1
             app.Connect() _
-                .Do(Sub() loopThread = CType(app("_threadBCL"), Threading.Thread)) _
+                .Do(Sub() loopThread = CType(app("_threadCommLoop"), Threading.Thread)) _
                 .Do(Sub() app.TypeText("textDataW", "5A")) _
                 .Do(Sub() app.Click("buttonWrite")) _
                 .WaitFor(peerRead(peer, 1)) _
@@ -148,7 +148,7 @@ Public Class SerialTests
                 .Do(Sub() peer.WriteBinary({&H33})) _
                 .WaitFor(Function() app.Box("textDataR").Text = "33 ") _
                 .Do(Sub() app.Check("checkConnect").Checked = False).Run()
-            Assert.Null(app("_threadBCL"))
+            Assert.Null(app("_threadCommLoop"))
         End Using
         Assert.NotEqual(Threading.Thread.CurrentThread.ManagedThreadId, loopThread.ManagedThreadId)
         Assert.False(loopThread.IsAlive)

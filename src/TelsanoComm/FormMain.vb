@@ -63,7 +63,7 @@ Partial Public Class FormMain : Inherits System.Windows.Forms.Form
     Private _comm As New Telsano.Comm.AwComm()
     Private _ini As New Telsano.Setting.AwIni()
     Private _codeConvert As New Telsano.ExEncoding.AwCodeConvert()
-    Private _threadBCL As Thread
+    Private _threadCommLoop As Thread
     ' Buffers.
     Private _sbBuff_R As New StringBuilder()
     ' Collections.
@@ -270,12 +270,12 @@ Partial Public Class FormMain : Inherits System.Windows.Forms.Form
     ''' <remarks></remarks>
     Private Sub beginCommLoop()
         Dim wroteBytes(0 To 0) As Byte
-        Dim LineTimeMicro As Integer
+        Dim byteTimeTicks As Integer
 
         ' Ticks are 100 ns, so 10^7 / BaudRate is one bit time in ticks, and times 10 gives ten
         ' bit times per byte. At 9600 baud: 10^7 / 9600 = 1041.67, rounded to 1042, times 10 =
         ' 10420 ticks, about 1.04 ms per byte.
-        LineTimeMicro = CInt(10 ^ 7 / _comm.BaudRate) * 10
+        byteTimeTicks = CInt(10 ^ 7 / _comm.BaudRate) * 10
         ' Runs until _connected is cleared. On the UI thread, DoEvents is what lets Connect and
         ' other events run meanwhile. Each pass handles one pending write, one read and at most
         ' one pattern byte.
@@ -326,40 +326,40 @@ Partial Public Class FormMain : Inherits System.Windows.Forms.Form
 
             ' Check the permission of looping write.
             If _enabled_LW Then
-                Dim navigable As Boolean = False
+                Dim permitted As Boolean = False
                 ' Check the condition.
                 Select Case _conditionIndex_LW
 
                     Case 0
                         ' 0 means no condition. 1 to 4 send only while CTS or DSR is in the chosen
                         ' state.
-                        navigable = True
+                        permitted = True
 
                     Case 1
                         If Not _comm.Cts Then
-                            navigable = True
+                            permitted = True
                         End If
 
                     Case 2
                         If _comm.Cts Then
-                            navigable = True
+                            permitted = True
                         End If
 
                     Case 3
                         If Not _comm.Dsr Then
-                            navigable = True
+                            permitted = True
                         End If
 
                     Case 4
                         If _comm.Dsr Then
-                            navigable = True
+                            permitted = True
                         End If
 
                 End Select
                 ' Is the condition right ?
-                If navigable Then
+                If permitted Then
                     ' The interval of time have passed ?
-                    If ((LineTimeMicro * _wroteCount_LW + 1) <= (Date.Now.Ticks - _startTicks_LW)) AndAlso (_connected) Then
+                    If ((byteTimeTicks * _wroteCount_LW + 1) <= (Date.Now.Ticks - _startTicks_LW)) AndAlso (_connected) Then
                         ' Write the a continuous code.
                         wroteBytes(0) = _currentValue_LW
                         ' The check above sends byte n (n = _wroteCount_LW, from 0) only after n
@@ -839,7 +839,7 @@ ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs _
         ' Without a thread the communication loop runs inside Connect's handler on this thread, and
         ' a form closed inside the loop's DoEvents leaves Mono's message loop running: so Disconnect
         ' comes first, and the handler closes the form once the loop has ended.
-        If _connected AndAlso _threadBCL Is Nothing Then
+        If _connected AndAlso _threadCommLoop Is Nothing Then
             _immediateCloseRequested = True
             e.Cancel = True
             checkConnect.Checked = False
@@ -1535,8 +1535,8 @@ ByVal sender As System.Object, ByVal e As System.EventArgs _
                 _comm.ClearReadBuffer()
                 If comboThread.SelectedIndex = 1 Then
                     ' Communication loop.
-                    _threadBCL = New System.Threading.Thread(AddressOf beginCommLoop)
-                    _threadBCL.Start()
+                    _threadCommLoop = New System.Threading.Thread(AddressOf beginCommLoop)
+                    _threadCommLoop.Start()
                 Else
                     ' Without a thread this call does not return until _connected is cleared,
                     ' through DoEvents, by unchecking Connect or by closing the form.
@@ -1579,12 +1579,12 @@ ByVal sender As System.Object, ByVal e As System.EventArgs _
                 checkContinuous.Checked = False
                 checkAutoUpdateR.Checked = False
             End If
-            If _threadBCL IsNot Nothing Then
+            If _threadCommLoop IsNot Nothing Then
                 ' The thread is aborted and joined before the reference is dropped, so a later
                 ' connect starts with no thread.
-                _threadBCL.Abort()
-                _threadBCL.Join()
-                _threadBCL = Nothing
+                _threadCommLoop.Abort()
+                _threadCommLoop.Join()
+                _threadCommLoop = Nothing
             End If
         End If
         ' Current condition of communication.
