@@ -442,10 +442,9 @@ End Structure
 		i = 0
 
 		Do
-			bytesTemp(0) = CByte(i)
 			' X2 gives two uppercase digits, e.g. 10 becomes "0A". D3 below pads to three, e.g. 7
 			' becomes "007". This keeps every entry a fixed width for the line arithmetic.
-			_hex(i) = bytesTemp(0).ToString("X2")
+			_hex(i) = i.ToString("X2")
 			i += 1
 		Loop While i <= Byte.MaxValue
 
@@ -453,8 +452,7 @@ End Structure
 		i = 0
 
 		Do
-			bytesTemp(0) = CByte(i)
-			_decimal(i) = bytesTemp(0).ToString("D3")
+			_decimal(i) = i.ToString("D3")
 			i += 1
 		Loop While i <= Byte.MaxValue
 

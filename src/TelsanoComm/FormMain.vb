@@ -550,7 +550,6 @@ Partial Public Class FormMain : Inherits System.Windows.Forms.Form
         End If
 
         sb = New StringBuilder()
-        Dim inputBytes(0 To 0) As Byte
 
         wroteLength = 0
         Select Case destMode
@@ -602,15 +601,13 @@ Partial Public Class FormMain : Inherits System.Windows.Forms.Form
                 For index = 0 To length - 1
                     ' The ISO or EIA code is turned into ASCII first, then shown through the same
                     ' table.
-                    inputBytes(0) = _codeConvert.ConvertToAscii(srcBytes(index), Telsano.ExEncoding.AwCodeType.Iso)
-                    sb.Append(_ascii(inputBytes(0)))
+                    sb.Append(_ascii(_codeConvert.ConvertToAscii(srcBytes(index), Telsano.ExEncoding.AwCodeType.Iso)))
                 Next
 
             Case 4
                 ' For the EIA Text.
                 For index = 0 To length - 1
-                    inputBytes(0) = _codeConvert.ConvertToAscii(srcBytes(index), Telsano.ExEncoding.AwCodeType.Eia)
-                    sb.Append(_ascii(inputBytes(0)))
+                    sb.Append(_ascii(_codeConvert.ConvertToAscii(srcBytes(index), Telsano.ExEncoding.AwCodeType.Eia)))
                 Next
 
         End Select
@@ -629,13 +626,11 @@ Partial Public Class FormMain : Inherits System.Windows.Forms.Form
 
         ' Setup the hex value.
         For index = 0 To ONE_K \ 4 - 1
-            srcBytes(0) = CByte(index)
-            _hex(index) = srcBytes(0).ToString("X2")
+            _hex(index) = index.ToString("X2")
         Next
         ' Setup the decimal value.
         For index = 0 To ONE_K \ 4 - 1
-            srcBytes(0) = CByte(index)
-            _decimal(index) = srcBytes(0).ToString("D3")
+            _decimal(index) = index.ToString("D3")
         Next
         ' Setup the a text of ASCII.
         _ascii(0) = _charNull
@@ -1443,8 +1438,8 @@ ByVal sender As System.Object, ByVal e As System.EventArgs _
         Dim tmpMin As Byte
         Dim tmpMax As Byte
         ' The list index equals the byte value, so it is cast straight to Byte.
-        tmpMin = CType(CInt(comboMin.SelectedIndex), [Byte])
-        tmpMax = CType(CInt(comboMax.SelectedIndex), [Byte])
+        tmpMin = CByte(comboMin.SelectedIndex)
+        tmpMax = CByte(comboMax.SelectedIndex)
         If checkContinuous.Checked Then
             If tmpMin <= tmpMax Then
                 ' Min, max and condition are locked while sending so the loop's values cannot
