@@ -334,27 +334,25 @@ Public Class AwComm
     ''' Default is None.</remarks>
     Public Property Handshake() As AwHandshake
         Get
-            Dim value As Byte
+            Dim value As AwHandshake
             ' &H300 is fOutX or fInX. It is tested first, so XON/XOFF wins if several modes'
             ' bits are present.
             If (_dcb.fBitFields And &H300) <> 0 Then
-                value = 1
+                value = AwHandshake.XOnXOff
             Else
                 ' &H2000 is RTS control mode 2 (handshake) in bits 12-13.
                 If (_dcb.fBitFields And &H2000) <> 0 Then
-                    value = 2
+                    value = AwHandshake.RtsCts
                 Else
                     ' &H20 is DTR control mode 2 (handshake) in bits 4-5. The None setting
                     ' uses &H10 (enable), which does not match here.
                     If (_dcb.fBitFields And &H20) <> 0 Then
-                        value = 3
+                        value = AwHandshake.DtrDsr
                     Else
-                        value = 0
+                        value = AwHandshake.None
                     End If
                 End If
             End If
-            ' These numbers are read as AwHandshake values, so they must line up with that
-            ' enum's members.
             Return value
         End Get
         Set(ByVal Value As AwHandshake)
